@@ -35,6 +35,7 @@ Public Class Form1
                 ' This blocks the UI thread until the decoder exits, because the count is only
                 ' valid once every WAV has been written.
                 proc.WaitForExit()
+                proc.Dispose()
 
                 ' Hitung file WAV hasil decode
                 Dim wavFiles As String() = Directory.GetFiles(tempDir, "*.wav")
@@ -46,12 +47,12 @@ Public Class Form1
                 btnBrowseOut.Enabled = True
                 btnStart.Enabled = True
 
-                ' Hapus file OGG di folder temp setelah dihitung
-                If File.Exists(tempOggPath) Then File.Delete(tempOggPath)
-
             Catch ex As Exception
                 lblTrackCount.Text = "Number of Tracks: - (Error)"
                 MessageBox.Show("Failed to calculate tracks: " & ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Finally
+                ' Hapus folder temp beserta file OGG dan WAV hasil hitung
+                If Directory.Exists(tempDir) Then Directory.Delete(tempDir, True)
             End Try
         End If
     End Sub
@@ -111,6 +112,7 @@ Public Class Form1
             End While
 
             proc.WaitForExit()
+            proc.Dispose()
 
             ' 100 is reported before the files are moved, so the bar is full while the moves still
             ' run.
@@ -152,6 +154,13 @@ Public Class Form1
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If e.Error IsNot Nothing Then
+            lblStatus.Text = "Decoding failed."
+            btnStart.Enabled = True
+            MessageBox.Show("Failed to decode: " & e.Error.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return
+        End If
+
         lblStatus.Text = "Decoding completed successfully."
         btnStart.Enabled = True
 

@@ -24,6 +24,8 @@ Friend NotInheritable Class App
         Directory.CreateDirectory(Folder)
         If withLayout Then Execute("bash", Path.Combine(Repository, "stubs", "layout.sh"), Folder)
         Directory.SetCurrentDirectory(Folder)
+        ' Mono's file dialog opens in the desktop folder once the folder it last used is gone.
+        Environment.SetEnvironmentVariable("XDG_DESKTOP_DIR", Folder)
         Starts.Add(Sub()
                        Try
                            GetType(OGG_Decoder.Form1).Assembly.EntryPoint.Invoke(Nothing, {New String() {}})

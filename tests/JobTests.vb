@@ -48,7 +48,9 @@ Public Class JobTests
     <Fact>
     Public Sub DecodesOneTrackIntoNameWav()
         Using app As New App()
+            Dim temps As String() = Directory.GetDirectories(Path.GetTempPath(), "OggTrackTemp_*")
             Assert.Equal("Number of Tracks: 1", app.SelectOgg(One))
+            Assert.Equal(temps, Directory.GetDirectories(Path.GetTempPath(), "OggTrackTemp_*"))
             Dim output As String = app.SelectOutput()
             Assert.Equal({"one.wav"}, Decode(app, output))
             AssertWav(Path.Combine(output, "one.wav"), 1, 22050, 4410)
@@ -75,6 +77,21 @@ Public Class JobTests
             Assert.StartsWith("Please select both", app.Answer("Warning"))
             Assert.Equal("Ready", app.Text("lblStatus"))
             Assert.Equal({"oggdec.exe"}, WindowsFolder(app))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub StartDecodeThatFailsShowsTheErrorNotSuccess()
+        Using app As New App()
+            Dim gone As String = Path.Combine(app.Folder, "gone.ogg")
+            File.Copy(One, gone)
+            app.SelectOgg(gone)
+            app.SelectOutput()
+            File.Delete(gone)
+            app.Click("btnStart")
+            Assert.StartsWith("Failed to decode", app.Answer("Error"))
+            Assert.Equal("Decoding failed.", app.Text("lblStatus"))
+            Assert.True(app.On(Function() app.Main.Controls("btnStart").Enabled))
         End Using
     End Sub
 
