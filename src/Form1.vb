@@ -85,10 +85,10 @@ Public Class Form1
         Dim oggPath As String = txtInputOgg.Text
         Dim outputFolder As String = txtOutputFolder.Text
 
-        Dim Path_System32 As String = "C:\Windows"
+        Dim windowsFolder As String = "C:\Windows"
 
         Dim fileNameWithoutExt As String = IO.Path.GetFileNameWithoutExtension(oggPath)
-        Dim tempOggPath As String = IO.Path.Combine(Path_System32, IO.Path.GetFileName(oggPath))
+        Dim tempOggPath As String = IO.Path.Combine(windowsFolder, IO.Path.GetFileName(oggPath))
 
         ' The copy happens before the Try, so the Finally only deletes a copy that was actually
         ' made.
@@ -97,9 +97,9 @@ Public Class Form1
         Try
             ' Jalankan oggdec.exe secara asinkron
             Dim procInfo As New ProcessStartInfo()
-            procInfo.FileName = IO.Path.Combine(Path_System32, "oggdec.exe")
+            procInfo.FileName = IO.Path.Combine(windowsFolder, "oggdec.exe")
             procInfo.Arguments = """" & IO.Path.GetFileName(tempOggPath) & """"
-            procInfo.WorkingDirectory = Path_System32
+            procInfo.WorkingDirectory = windowsFolder
             procInfo.UseShellExecute = False
             procInfo.CreateNoWindow = True
 
@@ -119,7 +119,7 @@ Public Class Form1
             BackgroundWorker1.ReportProgress(100) ' Menandakan decoding selesai
 
             ' Ambil semua file WAV yang dihasilkan
-            Dim wavFiles As String() = Directory.GetFiles(Path_System32, fileNameWithoutExt & "*.wav")
+            Dim wavFiles As String() = Directory.GetFiles(windowsFolder, fileNameWithoutExt & "*.wav")
             Array.Sort(wavFiles)
 
             ' With zero matches, the Else branch runs and its loop moves nothing.
